@@ -208,7 +208,7 @@ Public Class P2Wiz
                     System.IO.Directory.CreateDirectory(Application.StartupPath & "\Lists\OpenMedia")
                 End If
 
-                SB.Items(1).Text = "OpenMeida"
+                SB.Items(1).Text = "OpenMedia"
 
                 If LV.Items(0).Checked Then DDL(omServer & "ipfilter.dat.zip", sbPB.Control, omPath & "ipfilter.dat_P2Wiz.zip")
                 If LV.Items(1).Checked Then DDL(omServer & "ipfilter_full.dat.zip", sbPB.Control, omPath & "ipfilter.full.dat_P2Wiz.zip")
