@@ -19,6 +19,7 @@ Public Class P2WizTests
     Public Sub StartAppliesTheSettings()
         Using form = Start(Settings.Replace("scHorizCol = False", "scHorizCol = True").Replace("PeerGuardian = True", "PeerGuardian = False").Replace("BlueTack = False", "BlueTack = True" & vbLf & "btLVc1 = 150" & vbLf & "btLVc2 = 60"))
             Assert.Equal({40, 50, 640, 320}, {form.Top, form.Left, form.Width, form.Height})
+            Assert.Equal(150, form.scHoriz.SplitterDistance)
             Assert.True(form.scHoriz.Panel2Collapsed)
             Assert.False(form.scVert.Panel2Collapsed)
             Assert.True(form.sbBlueTack.Checked)
