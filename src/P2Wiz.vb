@@ -44,7 +44,7 @@ Public Class P2Wiz
     Private Sub P2Wiz_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             'GUI Settings
-            cfg = ini.Configs("GUI")
+            cfg = If(ini.Configs("GUI"), ini.AddConfig("GUI"))
 
             Me.Top = cfg.Get("Top", 300)
             Me.Left = cfg.Get("Left", 300)
@@ -52,10 +52,10 @@ Public Class P2Wiz
             Me.Width = cfg.Get("Width", 590)
             Me.Height = cfg.Get("Height", 280)
 
-            scHoriz.SplitterDistance = cfg.Get("scHoriz")
+            scHoriz.SplitterDistance = cfg.Get("scHoriz", scHoriz.SplitterDistance)
 
-            scHoriz.Panel2Collapsed = cfg.Get("scHorizCol")
-            scVert.Panel2Collapsed = cfg.Get("scVertCol")
+            scHoriz.Panel2Collapsed = cfg.Get("scHorizCol", False)
+            scVert.Panel2Collapsed = cfg.Get("scVertCol", False)
 
             'GUI lists
             If cfg.GetBoolean("PeerGuardian", True) Then
@@ -89,7 +89,7 @@ Public Class P2Wiz
             UseProxy = cfg.Get("UseProxy")
 
             pAddress = cfg.Get("Address")
-            pPort = cfg.Get("Port")
+            pPort = Val(cfg.Get("Port"))
             pUserName = cfg.Get("UserName")
             pPassword = cfg.Get("Password")
             pDomain = cfg.Get("Domain")
@@ -226,7 +226,7 @@ Public Class P2Wiz
                 If LV.Items(0).Checked Then DDL("http://coblitz.codeen.org:3125/min.midco.net/jinx/bluetack/level1.gz", sbPB.Control, btPath & "Level1_P2Wiz.gz")
                 If LV.Items(1).Checked Then DDL("http://min.midco.net/jinx/bluetack/level2.gz", sbPB.Control, btPath & "Level2_P2Wiz.gz")
                 If LV.Items(2).Checked Then DDL("http://www.bluetack.co.uk/config/level3.gz", sbPB.Control, btPath & "Level3_P2Wiz.gz")
-                If LV.Items(3).Checked Then DDL("http://www.bluetack.co.uk/config/trojan.zip", sbPB.Control, btPath & "Trojan_P2Wiz.gz")
+                If LV.Items(3).Checked Then DDL("http://www.bluetack.co.uk/config/trojan.zip", sbPB.Control, btPath & "Trojan_P2Wiz.zip")
                 If LV.Items(4).Checked Then DDL("http://www.btack.info/bluetack/nipfilter.dat.gz", sbPB.Control, btPath & "NIPfilter.dat_P2Wiz.gz")
                 If LV.Items(5).Checked Then DDL("http://www.btack.info/bluetack/pipfilter.dat.gz", sbPB.Control, btPath & "PIPfilter_P2Wiz.gz")
                 If LV.Items(6).Checked Then DDL("http://www.bluetack.info/temp/ads-trackers-and-bad-pr0n.gz", sbPB.Control, btPath & "Ads-Trackers-and-Bad-Pr0n_P2Wiz.gz")
@@ -257,10 +257,6 @@ Public Class P2Wiz
         Dim ioStream As IO.Stream
 
         Try
-            ' FileMode.Create truncates an existing file before the request is made, so a failed
-            ' request leaves an empty or partial file in its place.
-            ioFile = New IO.FileStream(FileName, IO.FileMode.Create)
-
             URLReq = Net.HttpWebRequest.Create(sURL)
             URLReq.Referer = wReferer
             URLReq.UserAgent = wUserAgent
@@ -271,19 +267,23 @@ Public Class P2Wiz
                 URLReq.Proxy = New Net.WebProxy(pAddress, pPort)
                 ' The three-argument credential is used only when a domain is configured.
                 If pDomain <> "" Then
-                    URLReq.Credentials = New Net.NetworkCredential(pUserName, pPassword, pDomain)
+                    URLReq.Proxy.Credentials = New Net.NetworkCredential(pUserName, pPassword, pDomain)
                 Else
-                    URLReq.Credentials = New Net.NetworkCredential(pUserName, pPassword)
+                    URLReq.Proxy.Credentials = New Net.NetworkCredential(pUserName, pPassword)
                 End If
             End If
 
             URLRes = URLReq.GetResponse()
             ioStream = URLReq.GetResponse().GetResponseStream()
 
+            ' FileMode.Create truncates an existing file, so it is opened only once the server has
+            ' answered: a failed request leaves an older list as it was.
+            ioFile = New IO.FileStream(FileName, IO.FileMode.Create)
+
             pProgress.Value = 0
-            ' ContentLength is -1 when the server sends no length. Maximum rejects negative
-            ' values, so the catch returns False after the target file has been truncated.
-            pProgress.Maximum = URLRes.ContentLength
+            ' ContentLength is -1 when the server sends no length, and Maximum rejects negative
+            ' values, so the bar then stays empty.
+            pProgress.Maximum = Math.Max(URLRes.ContentLength, 0)
 
             Do
                 iBytesRead = ioStream.Read(bBuffer, 0, 1000)
@@ -292,7 +292,7 @@ Public Class P2Wiz
                 If pProgress.Value + iBytesRead <= pProgress.Maximum Then
                     pProgress.Value += iBytesRead
                 Else
-                    pProgress.Value += pProgress.Maximum
+                    pProgress.Value = pProgress.Maximum
                 End If
                 ' The final Read returns 0, which writes nothing and ends the loop.
                 ioFile.Write(bBuffer, 0, iBytesRead)
@@ -309,6 +309,8 @@ Public Class P2Wiz
 
             Return True
         Catch ex As Exception
+            If ioFile IsNot Nothing Then ioFile.Close()
+            If URLRes IsNot Nothing Then URLRes.Close()
             Return False
         End Try
     End Function
@@ -318,14 +320,14 @@ Public Class P2Wiz
     ''' </summary>
     Private Sub LV_ColumnWidthChanging(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnWidthChangingEventArgs) Handles LV.ColumnWidthChanging
         If sbPeerGuardian.Checked Then
-            ini.Configs("GUI").Set("pgLVc1", LV.Columns(0).Width)
-            ini.Configs("GUI").Set("pgLVc2", LV.Columns(1).Width)
+            ini.Configs("GUI").Set("pgLVc1", If(e.ColumnIndex = 0, e.NewWidth, LV.Columns(0).Width))
+            ini.Configs("GUI").Set("pgLVc2", If(e.ColumnIndex = 1, e.NewWidth, LV.Columns(1).Width))
         ElseIf sbOpenMedia.Checked Then
-            ini.Configs("GUI").Set("omLVc1", LV.Columns(0).Width)
-            ini.Configs("GUI").Set("omLVc2", LV.Columns(1).Width)
+            ini.Configs("GUI").Set("omLVc1", If(e.ColumnIndex = 0, e.NewWidth, LV.Columns(0).Width))
+            ini.Configs("GUI").Set("omLVc2", If(e.ColumnIndex = 1, e.NewWidth, LV.Columns(1).Width))
         ElseIf sbBlueTack.Checked Then
-            ini.Configs("GUI").Set("btLVc1", LV.Columns(0).Width)
-            ini.Configs("GUI").Set("btLVc2", LV.Columns(1).Width)
+            ini.Configs("GUI").Set("btLVc1", If(e.ColumnIndex = 0, e.NewWidth, LV.Columns(0).Width))
+            ini.Configs("GUI").Set("btLVc2", If(e.ColumnIndex = 1, e.NewWidth, LV.Columns(1).Width))
         End If
     End Sub
 

@@ -27,6 +27,12 @@ Public Class P2WizTests
             Assert.Equal({150, 60}, {form.LV.Columns(0).Width, form.LV.Columns(1).Width})
             Assert.Equal("Ready", form.sbStatus.Text)
         End Using
+        ' No GUI section, so no splitter key either, and a blank proxy port.
+        Using form = Start(Settings.Substring(Settings.IndexOf("[NET]")).Replace("Port = 0", "Port = "))
+            Assert.Equal(24, form.LV.Items.Count)
+            Assert.True(form.scHoriz.SplitterDistance > form.scHoriz.Panel1MinSize)
+            Assert.Equal("Ready", form.sbStatus.Text)
+        End Using
     End Sub
 
     <Fact>
@@ -113,6 +119,9 @@ Public Class P2WizTests
         Dim served As String = IO.Path.Combine(Application.StartupPath, "served")
         Dim lists As String = IO.Path.Combine(Application.StartupPath, "Lists")
         If IO.Directory.Exists(lists) Then IO.Directory.Delete(lists, True)
+        ' An older list that the server no longer has.
+        IO.Directory.CreateDirectory(IO.Path.Combine(lists, "PeerGuardian"))
+        IO.File.WriteAllText(IO.Path.Combine(lists, "PeerGuardian", "bogon.p2bv3_P2Wiz.7z"), "older list")
         Dim files As New Dictionary(Of String, String) From {
             {"lists.blocklist.org/ads.zip", "PeerGuardian/ads.p2p_P2Wiz.zip"},
             {"lists.blocklist.org/phishing.p2b.gz", "PeerGuardian/phishing.p2bv2_P2Wiz.gz"},
@@ -127,10 +136,10 @@ Public Class P2WizTests
         probe.Start()
         Dim port As Integer = CType(probe.LocalEndpoint, Net.IPEndPoint).Port
         probe.Stop()
-        Dim server As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(Application.StartupPath, "ListServer.exe") & """ """ & served & """ " & port) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim server As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(Application.StartupPath, "ListServer.exe") & """ """ & served & """ " & port & " user:secret") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
             Assert.StartsWith("Serving", server.StandardOutput.ReadLine())
-            Using form = Start(Settings.Replace("UseProxy = False", "UseProxy = True").Replace("Port = 0", "Port = " & port))
+            Using form = Start(Settings.Replace("UseProxy = False", "UseProxy = True").Replace("Port = 0", "Port = " & port).Replace("UserName = ", "UserName = user").Replace("Password = ", "Password = secret"))
                 form.LV.Items(0).Checked = True
                 form.LV.Items(5).Checked = True
                 form.LV.Items(16).Checked = True
@@ -152,8 +161,30 @@ Public Class P2WizTests
         For Each file In files
             Assert.Equal(IO.File.ReadAllText(IO.Path.Combine(served, file.Key)), IO.File.ReadAllText(IO.Path.Combine(lists, file.Value)))
         Next
+        Assert.Equal("older list", IO.File.ReadAllText(IO.Path.Combine(lists, "PeerGuardian", "bogon.p2bv3_P2Wiz.7z")))
         Dim log As String = server.StandardOutput.ReadToEnd()
         Assert.Contains("http://lists.blocklist.org/ads.zip User-Agent: P2Wiz test Referer: http://referer.test/ 200 OK", log)
         Assert.Contains("http://lists.blocklist.org/bogon.7z User-Agent: P2Wiz test Referer: http://referer.test/ 404 Not Found", log)
+    End Sub
+
+    <Fact>
+    Public Sub DownloadSavesAListSentWithoutALength()
+        Dim proxy As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        proxy.Start()
+        Dim answer = Threading.Tasks.Task.Run(
+            Sub()
+                Using client = proxy.AcceptTcpClient(), reader As New IO.StreamReader(client.GetStream())
+                    Do While reader.ReadLine() <> ""
+                    Loop
+                    Dim reply As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf & "ads list")
+                    client.GetStream().Write(reply, 0, reply.Length)
+                End Using
+            End Sub)
+        Using form = Start(Settings.Replace("UseProxy = False", "UseProxy = True").Replace("Port = 0", "Port = " & CType(proxy.LocalEndpoint, Net.IPEndPoint).Port))
+            form.LV.Items(0).Checked = True
+            form.bDownload.PerformClick()
+        End Using
+        proxy.Stop()
+        Assert.Equal("ads list", IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "Lists", "PeerGuardian", "ads.p2p_P2Wiz.zip")))
     End Sub
 End Class
