@@ -27,7 +27,7 @@ Module ListServer
                                 If line.StartsWith("Proxy-Authorization: Basic ", StringComparison.OrdinalIgnoreCase) Then login = Text.Encoding.UTF8.GetString(Convert.FromBase64String(line.Substring(27).Trim()))
                                 line = reader.ReadLine()
                             Loop
-        
+
                             Dim file As String = IO.Path.Combine(args(0), url.Host & Uri.UnescapeDataString(url.AbsolutePath))
                             Dim found As Boolean = IO.File.Exists(file)
                             Dim body As Byte() = If(found, IO.File.ReadAllBytes(file), New Byte() {})
