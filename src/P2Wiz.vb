@@ -94,9 +94,7 @@ Public Class P2Wiz
             pPassword = cfg.Get("Password")
             pDomain = cfg.Get("Domain")
 
-            ' Items(1) is sbStatus, following the order the status strip items were added: sbDD,
-            ' sbStatus, sbCount.
-            SB.Items(1).Text = "Ready"
+            sbStatus.Text = "Ready"
         Catch ex As Exception
         End Try
     End Sub
@@ -165,7 +163,7 @@ Public Class P2Wiz
                     System.IO.Directory.CreateDirectory(Application.StartupPath & "\Lists\PeerGuardian")
                 End If
 
-                SB.Items(1).Text = "PeerGuardian"
+                sbStatus.Text = "PeerGuardian"
 
                 ' Downloads run one after another on the UI thread. DDL's result is not checked,
                 ' so a failed file does not stop the rest and "Done" is still shown.
@@ -201,27 +199,27 @@ Public Class P2Wiz
                 If LV.Items(22).Checked Then DDL(pgServer & "spy.p2b.gz", sbPB.Control, pgPath & "spy.p2bv2_P2Wiz.gz")
                 If LV.Items(23).Checked Then DDL(pgServer & "spy.7z", sbPB.Control, pgPath & "spy.p2bv3_P2Wiz.7z")
 
-                SB.Items(1).Text = "PeerGuardian - Done"
+                sbStatus.Text = "PeerGuardian - Done"
             ElseIf sbOpenMedia.Checked Then
                 If Not System.IO.File.Exists(Application.StartupPath & "\Lists") Then
                     System.IO.Directory.CreateDirectory(Application.StartupPath & "\Lists")
                     System.IO.Directory.CreateDirectory(Application.StartupPath & "\Lists\OpenMedia")
                 End If
 
-                SB.Items(1).Text = "OpenMedia"
+                sbStatus.Text = "OpenMedia"
 
                 If LV.Items(0).Checked Then DDL(omServer & "ipfilter.dat.zip", sbPB.Control, omPath & "ipfilter.dat_P2Wiz.zip")
                 If LV.Items(1).Checked Then DDL(omServer & "ipfilter_full.dat.zip", sbPB.Control, omPath & "ipfilter.full.dat_P2Wiz.zip")
                 If LV.Items(2).Checked Then DDL(omServer & "guarding.p2p.zip", sbPB.Control, omPath & "guarding.p2p_P2Wiz.zip")
                 If LV.Items(3).Checked Then DDL(omServer & "guarding_full.p2p.zip", sbPB.Control, omPath & "guarding_full.p2p_P2Wiz.zip")
-                SB.Items(1).Text = "OpenMedia - Done"
+                sbStatus.Text = "OpenMedia - Done"
             ElseIf sbBlueTack.Checked Then
                 If Not System.IO.File.Exists(Application.StartupPath & "\Lists") Then
                     System.IO.Directory.CreateDirectory(Application.StartupPath & "\Lists")
                     System.IO.Directory.CreateDirectory(Application.StartupPath & "\Lists\BlueTack")
                 End If
 
-                SB.Items(1).Text = "BlueTack"
+                sbStatus.Text = "BlueTack"
 
                 If LV.Items(0).Checked Then DDL("http://coblitz.codeen.org:3125/min.midco.net/jinx/bluetack/level1.gz", sbPB.Control, btPath & "Level1_P2Wiz.gz")
                 If LV.Items(1).Checked Then DDL("http://min.midco.net/jinx/bluetack/level2.gz", sbPB.Control, btPath & "Level2_P2Wiz.gz")
@@ -240,7 +238,7 @@ Public Class P2Wiz
                 If LV.Items(14).Checked Then DDL("http://www.bluetack.co.uk/config/spyware.gz", sbPB.Control, btPath & "Spyware_P2Wiz.gz")
                 If LV.Items(15).Checked Then DDL("http://www.bluetack.co.uk/config/templist.gz", sbPB.Control, btPath & "TempList_P2Wiz.gz")
 
-                SB.Items(1).Text = "BlueTack - Done"
+                sbStatus.Text = "BlueTack - Done"
             End If
         Catch ex As Exception
         End Try
@@ -332,10 +330,10 @@ Public Class P2Wiz
     End Sub
 
     ''' <summary>
-    ''' Items(2) is sbCount. Example: 3 of 24 PeerGuardian rows checked shows "3/24".
+    ''' Example: 3 of 24 PeerGuardian rows checked shows "3/24".
     ''' </summary>
     Private Sub LV_ItemChecked(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles LV.ItemChecked
-        SB.Items(2).Text = LV.CheckedItems.Count & "/" & LV.Items.Count
+        sbCount.Text = LV.CheckedItems.Count & "/" & LV.Items.Count
     End Sub
 
     ''' <summary>
