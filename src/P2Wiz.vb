@@ -272,7 +272,7 @@ Public Class P2Wiz
             End If
 
             URLRes = URLReq.GetResponse()
-            ioStream = URLReq.GetResponse().GetResponseStream()
+            ioStream = URLRes.GetResponseStream()
 
             ' FileMode.Create truncates an existing file, so it is opened only once the server has
             ' answered: a failed request leaves an older list as it was.
