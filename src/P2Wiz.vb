@@ -520,7 +520,7 @@ Public Class P2Wiz
     ''' Each change of Checked raises ItemChecked, so the count label updates as the loop runs.
     ''' Afterwards the shared Item field holds the last row.
     ''' </summary>
-    Private Sub cmSelectAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmCheckAll.Click
+    Private Sub cmCheckAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmCheckAll.Click
         For Each Item In LV.Items
             Item.Checked = True
         Next
