@@ -249,8 +249,6 @@ Public Class P2Wiz
     ''' </summary>
     Public Function DDL(ByVal sURL As String, ByVal pProgress As ProgressBar, ByVal FileName As String) As Boolean
         Dim ioFile As IO.FileStream
-        ' Declaring with an upper bound of 999 gives 1000 bytes, matching the count passed to
-        ' Read.
         Dim bBuffer(999) As Byte
         Dim ioStream As IO.Stream
 
@@ -284,7 +282,7 @@ Public Class P2Wiz
             pProgress.Maximum = Math.Max(URLRes.ContentLength, 0)
 
             Do
-                iBytesRead = ioStream.Read(bBuffer, 0, 1000)
+                iBytesRead = ioStream.Read(bBuffer, 0, bBuffer.Length)
                 ' This keeps Value within Maximum. Example: with Maximum 2500 and Value 2000, a
                 ' 1000-byte read would reach 3000, so this branch is skipped.
                 If pProgress.Value + iBytesRead <= pProgress.Maximum Then
